@@ -39,11 +39,9 @@ Public Class UIMenu
     Public Event OnMenuClose(sender As UIMenu)
 
     Public Sub New(title As String, subtitle As String)
-        Me.Title = title
         Me.Subtitle = subtitle
     End Sub
 
-    Public ReadOnly Property Title As String
     Public ReadOnly Property Subtitle As String
     Public ReadOnly Property MenuItems As New List(Of UIMenuItem)
     Public Property MouseEdgeEnabled As Boolean
