@@ -221,8 +221,8 @@ Module Helper
                                   tno1 As Integer, tno2 As Integer, tno3 As Integer, tno4 As Integer,
                                   percent As Single) As Integer
         ' This uses the same join-and-parse scheme as Daily3BoxCalc and assumes single digits the
-        ' same way. Twelve of the 24 orderings of the player's digits are built here, and the
-        ' ticket digits go through the same twelve patterns below.
+        ' same way. Twelve of the 24 orderings of the drawn digits are built here, and all 24
+        ' orderings of the ticket digits below.
         Dim sno1 = CType(no1 & no2 & no3 & no4, Integer)
         Dim sno2 = CType(no1 & no3 & no4 & no2, Integer)
         Dim sno3 = CType(no1 & no4 & no2 & no3, Integer)
@@ -248,13 +248,24 @@ Module Helper
         Dim tsno10 = CType(tno4 & tno1 & tno2 & tno3, Integer)
         Dim tsno11 = CType(tno4 & tno2 & tno3 & tno1, Integer)
         Dim tsno12 = CType(tno4 & tno3 & tno1 & tno2, Integer)
+        Dim tsno13 = CType(tno1 & tno2 & tno4 & tno3, Integer)
+        Dim tsno14 = CType(tno1 & tno3 & tno2 & tno4, Integer)
+        Dim tsno15 = CType(tno1 & tno4 & tno3 & tno2, Integer)
+        Dim tsno16 = CType(tno2 & tno1 & tno4 & tno3, Integer)
+        Dim tsno17 = CType(tno2 & tno3 & tno1 & tno4, Integer)
+        Dim tsno18 = CType(tno2 & tno4 & tno3 & tno1, Integer)
+        Dim tsno19 = CType(tno3 & tno1 & tno4 & tno2, Integer)
+        Dim tsno20 = CType(tno3 & tno2 & tno1 & tno4, Integer)
+        Dim tsno21 = CType(tno3 & tno4 & tno2 & tno1, Integer)
+        Dim tsno22 = CType(tno4 & tno1 & tno3 & tno2, Integer)
+        Dim tsno23 = CType(tno4 & tno2 & tno1 & tno3, Integer)
+        Dim tsno24 = CType(tno4 & tno3 & tno2 & tno1, Integer)
 
         Dim price As Integer = 0
 
-        ' There are 144 comparisons, and each hit adds 417 × percent with per-step rounding. Only
-        ' half the orderings are listed, so the hit count depends on how the ticket is ordered. At
-        ' percent 1.0, 1,2,3,4 against 1,2,3,4 gives 12 hits (5004), while against 1,2,4,3 it
-        ' gives only 6 (2502).
+        ' There are 288 comparisons, and each hit adds 417 × percent with per-step rounding. With
+        ' distinct digits each drawn ordering equals exactly one ticket ordering, so at percent
+        ' 1.0, 1,2,3,4 against 1,2,3,4, 1,2,4,3 or any other order gives 12 hits (5004).
         If sno1 = tsno1 Then
             price = CInt(price + 417 * percent)
         End If
@@ -708,6 +719,450 @@ Module Helper
             price = CInt(price + 417 * percent)
         End If
         If sno12 = tsno12 Then
+            price = CInt(price + 417 * percent)
+        End If
+
+        If sno1 = tsno13 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno1 = tsno14 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno1 = tsno15 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno1 = tsno16 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno1 = tsno17 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno1 = tsno18 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno1 = tsno19 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno1 = tsno20 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno1 = tsno21 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno1 = tsno22 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno1 = tsno23 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno1 = tsno24 Then
+            price = CInt(price + 417 * percent)
+        End If
+
+        If sno2 = tsno13 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno2 = tsno14 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno2 = tsno15 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno2 = tsno16 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno2 = tsno17 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno2 = tsno18 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno2 = tsno19 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno2 = tsno20 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno2 = tsno21 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno2 = tsno22 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno2 = tsno23 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno2 = tsno24 Then
+            price = CInt(price + 417 * percent)
+        End If
+
+        If sno3 = tsno13 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno3 = tsno14 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno3 = tsno15 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno3 = tsno16 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno3 = tsno17 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno3 = tsno18 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno3 = tsno19 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno3 = tsno20 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno3 = tsno21 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno3 = tsno22 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno3 = tsno23 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno3 = tsno24 Then
+            price = CInt(price + 417 * percent)
+        End If
+
+        If sno4 = tsno13 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno4 = tsno14 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno4 = tsno15 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno4 = tsno16 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno4 = tsno17 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno4 = tsno18 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno4 = tsno19 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno4 = tsno20 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno4 = tsno21 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno4 = tsno22 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno4 = tsno23 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno4 = tsno24 Then
+            price = CInt(price + 417 * percent)
+        End If
+
+        If sno5 = tsno13 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno5 = tsno14 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno5 = tsno15 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno5 = tsno16 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno5 = tsno17 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno5 = tsno18 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno5 = tsno19 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno5 = tsno20 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno5 = tsno21 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno5 = tsno22 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno5 = tsno23 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno5 = tsno24 Then
+            price = CInt(price + 417 * percent)
+        End If
+
+        If sno6 = tsno13 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno6 = tsno14 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno6 = tsno15 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno6 = tsno16 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno6 = tsno17 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno6 = tsno18 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno6 = tsno19 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno6 = tsno20 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno6 = tsno21 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno6 = tsno22 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno6 = tsno23 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno6 = tsno24 Then
+            price = CInt(price + 417 * percent)
+        End If
+
+        If sno7 = tsno13 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno7 = tsno14 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno7 = tsno15 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno7 = tsno16 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno7 = tsno17 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno7 = tsno18 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno7 = tsno19 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno7 = tsno20 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno7 = tsno21 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno7 = tsno22 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno7 = tsno23 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno7 = tsno24 Then
+            price = CInt(price + 417 * percent)
+        End If
+
+        If sno8 = tsno13 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno8 = tsno14 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno8 = tsno15 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno8 = tsno16 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno8 = tsno17 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno8 = tsno18 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno8 = tsno19 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno8 = tsno20 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno8 = tsno21 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno8 = tsno22 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno8 = tsno23 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno8 = tsno24 Then
+            price = CInt(price + 417 * percent)
+        End If
+
+        If sno9 = tsno13 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno9 = tsno14 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno9 = tsno15 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno9 = tsno16 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno9 = tsno17 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno9 = tsno18 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno9 = tsno19 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno9 = tsno20 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno9 = tsno21 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno9 = tsno22 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno9 = tsno23 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno9 = tsno24 Then
+            price = CInt(price + 417 * percent)
+        End If
+
+        If sno10 = tsno13 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno10 = tsno14 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno10 = tsno15 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno10 = tsno16 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno10 = tsno17 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno10 = tsno18 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno10 = tsno19 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno10 = tsno20 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno10 = tsno21 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno10 = tsno22 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno10 = tsno23 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno10 = tsno24 Then
+            price = CInt(price + 417 * percent)
+        End If
+
+        If sno11 = tsno13 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno11 = tsno14 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno11 = tsno15 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno11 = tsno16 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno11 = tsno17 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno11 = tsno18 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno11 = tsno19 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno11 = tsno20 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno11 = tsno21 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno11 = tsno22 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno11 = tsno23 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno11 = tsno24 Then
+            price = CInt(price + 417 * percent)
+        End If
+
+        If sno12 = tsno13 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno12 = tsno14 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno12 = tsno15 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno12 = tsno16 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno12 = tsno17 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno12 = tsno18 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno12 = tsno19 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno12 = tsno20 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno12 = tsno21 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno12 = tsno22 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno12 = tsno23 Then
+            price = CInt(price + 417 * percent)
+        End If
+        If sno12 = tsno24 Then
             price = CInt(price + 417 * percent)
         End If
         Return price

@@ -15,9 +15,9 @@ Public Class PrizeRuleTests
     End Sub
 
     <Fact>
-    Sub Daily4BoxCountsHalfTheOrderings()
+    Sub Daily4BoxPaysTheSameWhateverTheTicketsOrder()
         Assert.Equal(5004, Helper.Daily4BoxCalc(1, 2, 3, 4, 1, 2, 3, 4, 1.0F))
-        Assert.Equal(2502, Helper.Daily4BoxCalc(1, 2, 3, 4, 1, 2, 4, 3, 1.0F))
+        Assert.Equal(5004, Helper.Daily4BoxCalc(1, 2, 3, 4, 1, 2, 4, 3, 1.0F))
         Assert.Equal(0, Helper.Daily4BoxCalc(1, 2, 3, 4, 1, 2, 3, 5, 1.0F))
     End Sub
 
