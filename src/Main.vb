@@ -130,24 +130,30 @@ Public Class Main
         d43no3 = r.Next(0, 10)
         d43no4 = r.Next(0, 10)
 
-        f5no1 = r.Next(1, 40)
-        f5no2 = r.Next(1, 40)
-        f5no3 = r.Next(1, 40)
-        f5no4 = r.Next(1, 40)
-        f5no5 = r.Next(1, 40)
+        Do
+            f5no1 = r.Next(1, 40)
+            f5no2 = r.Next(1, 40)
+            f5no3 = r.Next(1, 40)
+            f5no4 = r.Next(1, 40)
+            f5no5 = r.Next(1, 40)
+        Loop Until New HashSet(Of Integer)({f5no1, f5no2, f5no3, f5no4, f5no5}).Count = 5
 
-        pbno1 = r.Next(1, 70)
-        pbno2 = r.Next(1, 70)
-        pbno3 = r.Next(1, 70)
-        pbno4 = r.Next(1, 70)
-        pbno5 = r.Next(1, 70)
+        Do
+            pbno1 = r.Next(1, 70)
+            pbno2 = r.Next(1, 70)
+            pbno3 = r.Next(1, 70)
+            pbno4 = r.Next(1, 70)
+            pbno5 = r.Next(1, 70)
+        Loop Until New HashSet(Of Integer)({pbno1, pbno2, pbno3, pbno4, pbno5}).Count = 5
         pball = r.Next(1, 27)
 
-        mmno1 = r.Next(1, 71)
-        mmno2 = r.Next(1, 71)
-        mmno3 = r.Next(1, 71)
-        mmno4 = r.Next(1, 71)
-        mmno5 = r.Next(1, 71)
+        Do
+            mmno1 = r.Next(1, 71)
+            mmno2 = r.Next(1, 71)
+            mmno3 = r.Next(1, 71)
+            mmno4 = r.Next(1, 71)
+            mmno5 = r.Next(1, 71)
+        Loop Until New HashSet(Of Integer)({mmno1, mmno2, mmno3, mmno4, mmno5}).Count = 5
         mmega = r.Next(1, 26)
 
         f8no1 = r.Next(0, 100)
@@ -244,24 +250,30 @@ Public Class Main
             d43no3 = r.Next(0, 10)
             d43no4 = r.Next(0, 10)
 
-            f5no1 = r.Next(1, 40)
-            f5no2 = r.Next(1, 40)
-            f5no3 = r.Next(1, 40)
-            f5no4 = r.Next(1, 40)
-            f5no5 = r.Next(1, 40)
+            Do
+                f5no1 = r.Next(1, 40)
+                f5no2 = r.Next(1, 40)
+                f5no3 = r.Next(1, 40)
+                f5no4 = r.Next(1, 40)
+                f5no5 = r.Next(1, 40)
+            Loop Until New HashSet(Of Integer)({f5no1, f5no2, f5no3, f5no4, f5no5}).Count = 5
 
-            pbno1 = r.Next(1, 70)
-            pbno2 = r.Next(1, 70)
-            pbno3 = r.Next(1, 70)
-            pbno4 = r.Next(1, 70)
-            pbno5 = r.Next(1, 70)
+            Do
+                pbno1 = r.Next(1, 70)
+                pbno2 = r.Next(1, 70)
+                pbno3 = r.Next(1, 70)
+                pbno4 = r.Next(1, 70)
+                pbno5 = r.Next(1, 70)
+            Loop Until New HashSet(Of Integer)({pbno1, pbno2, pbno3, pbno4, pbno5}).Count = 5
             pball = r.Next(1, 27)
 
-            mmno1 = r.Next(1, 71)
-            mmno2 = r.Next(1, 71)
-            mmno3 = r.Next(1, 71)
-            mmno4 = r.Next(1, 71)
-            mmno5 = r.Next(1, 71)
+            Do
+                mmno1 = r.Next(1, 71)
+                mmno2 = r.Next(1, 71)
+                mmno3 = r.Next(1, 71)
+                mmno4 = r.Next(1, 71)
+                mmno5 = r.Next(1, 71)
+            Loop Until New HashSet(Of Integer)({mmno1, mmno2, mmno3, mmno4, mmno5}).Count = 5
             mmega = r.Next(1, 26)
 
             f8no1 = r.Next(0, 100)
