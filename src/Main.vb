@@ -516,7 +516,7 @@ Public Class Main
 
                 Case iPowerball.Text
                     ' The sixth number (the POWERBOMB ball) is checked against the same 69 limit
-                    ' as the first five.
+                    ' as the first five, then against the 26 that the ball is drawn from.
                     Dim input As String = GTA.Game.GetUserInput(19)
                     If input.Contains("-") Then
                         Dim nos = input.Split("-")
@@ -526,6 +526,10 @@ Public Class Main
                                 Return
                             End If
                         Next
+                        If nos(5) > 26 Then
+                            Call Helper.DisplayNotificationThisFrame("SALotto", "POWERBOMB", "The POWERBOMB number can not greater than 26.", "CHAR_DETONATEBOMB", True, Helper.IconType.DollarSignIcon)
+                            Return
+                        End If
 
                         Dim ticket As New Ticket(playerPed.Model, Ticket.TicketTypes.Powerball, selectedItem.SubInteger1, CInt(nos(0)), CInt(nos(1)), CInt(nos(2)), CInt(nos(3)), CInt(nos(4)), CInt(nos(5)), 0, 0)
                         tickets.Add(ticket)
@@ -545,6 +549,10 @@ Public Class Main
                                 Return
                             End If
                         Next
+                        If nos(5) > 25 Then
+                            Call Helper.DisplayNotificationThisFrame("SALotto", "MULTI Millions", "The MULTI number can not greater than 25.", "CHAR_DETONATEBOMB", True, Helper.IconType.DollarSignIcon)
+                            Return
+                        End If
 
                         Dim ticket As New Ticket(playerPed.Model, Ticket.TicketTypes.MegaMillions, selectedItem.SubInteger1, CInt(nos(0)), CInt(nos(1)), CInt(nos(2)), CInt(nos(3)), CInt(nos(4)), CInt(nos(5)), 0, 0)
                         tickets.Add(ticket)
@@ -722,13 +730,15 @@ Public Class Main
 
     Private Sub DrawFantasticTickets()
         Try
+            Dim drawJackpot As Integer = jackpot
             For Each t As Ticket In tickets.ToList()
                 If t.Player = playerPed.Model Then
                     Select Case t.TicketType
                         Case Ticket.TicketTypes.Fantasy5
-                            ' The current jackpot is passed in, so the payout depends on how many
-                            ' ticks have passed since it was last reset.
-                            Dim win As Integer = Helper.Fantasy5PrizeCalc(f5no1, f5no2, f5no3, f5no4, f5no5, t.No1, t.No2, t.No3, t.No4, t.No5, jackpot, t.Multiplier)
+                            ' The jackpot as the draw began is passed in, so the payout depends on
+                            ' how many ticks have passed since it was last reset, and every ticket
+                            ' of the draw is paid against the same jackpot.
+                            Dim win As Integer = Helper.Fantasy5PrizeCalc(f5no1, f5no2, f5no3, f5no4, f5no5, t.No1, t.No2, t.No3, t.No4, t.No5, drawJackpot, t.Multiplier)
                             Call Helper.DisplayNotificationThisFrame("SALotto", "Fantastic 5", "Result: " & f5no1 & " " & f5no2 & " " & f5no3 & " " & f5no4 & " " & f5no5 & " ~n~ Ticket No.: " & t.No1 & " " & t.No2 & " " & t.No3 & " " & t.No4 & " " & t.No5 & " ~n~ Win: $" & win.ToString("N0"), "CHAR_DETONATEBOMB", True, Helper.IconType.DollarSignIcon)
 
                             If Not win = 0 Then
