@@ -42,9 +42,7 @@ Module Helper
         ' text is re-cut from Text by index and only its length is taken from the piece.
         Dim pieces = SplitStringEveryNth(Text, 99)
         For k As Integer = 0 To pieces.Length - 1
-            Dim pars(0) As InputArgument
-            pars(0) = CType(Text.Substring(k * 99, pieces(k).Length), InputArgument)
-            Native.Function.Call(Hash._ADD_TEXT_COMPONENT_STRING, pars)
+            Native.Function.Call(Hash._ADD_TEXT_COMPONENT_STRING, Text.Substring(k * 99, pieces(k).Length))
         Next
     End Sub
 
