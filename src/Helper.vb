@@ -1541,11 +1541,11 @@ Module Helper
         Script.Wait(1000)
         ' This joins six single digits, for example "153525".
         AlphabetString = num1 & num2 & num3 & num4 & num5 & num6
-        Dim num1count As String = CountCharacter(AlphabetString, "1")
-        Dim num2count As String = CountCharacter(AlphabetString, "2")
-        Dim num3count As String = CountCharacter(AlphabetString, "3")
-        Dim num4count As String = CountCharacter(AlphabetString, "4")
-        Dim num5count As String = CountCharacter(AlphabetString, "5")
+        Dim num1count As Integer = CountCharacter(AlphabetString, "1")
+        Dim num2count As Integer = CountCharacter(AlphabetString, "2")
+        Dim num3count As Integer = CountCharacter(AlphabetString, "3")
+        Dim num4count As Integer = CountCharacter(AlphabetString, "4")
+        Dim num5count As Integer = CountCharacter(AlphabetString, "5")
 
         ' A value needs to appear in three of the six slots. Tiers add up, so 1,1,1,2,2,2 pays
         ' 55000, and "153525" has three 5s and pays 1.
