@@ -1481,7 +1481,7 @@ Module Helper
 
     Public Function ScratcherSpin() As Integer
         Dim Prize As Integer = 0
-        Dim AlphabetString As String = Nothing
+        Dim SlotDigits As String = Nothing
         ' The background lasts 9000 ms. Each slot below starts one second later and lasts 1000 ms
         ' less, so every layer expires at the same 9-second mark. Levels -999 to -993 keep the
         ' seven images at separate levels.
@@ -1540,12 +1540,12 @@ Module Helper
         DrawTexture(String.Format(".\scripts\SALotto\{0}6.png", num6), 0, -993, 3000, New System.Drawing.Point(WIDTH * 0.3, HEIGHT * 0.3), New System.Drawing.Size(567, 283), 0, Drawing.Color.White)
         Script.Wait(1000)
         ' This joins six single digits, for example "153525".
-        AlphabetString = num1 & num2 & num3 & num4 & num5 & num6
-        Dim num1count As Integer = CountCharacter(AlphabetString, "1")
-        Dim num2count As Integer = CountCharacter(AlphabetString, "2")
-        Dim num3count As Integer = CountCharacter(AlphabetString, "3")
-        Dim num4count As Integer = CountCharacter(AlphabetString, "4")
-        Dim num5count As Integer = CountCharacter(AlphabetString, "5")
+        SlotDigits = num1 & num2 & num3 & num4 & num5 & num6
+        Dim num1count As Integer = CountCharacter(SlotDigits, "1")
+        Dim num2count As Integer = CountCharacter(SlotDigits, "2")
+        Dim num3count As Integer = CountCharacter(SlotDigits, "3")
+        Dim num4count As Integer = CountCharacter(SlotDigits, "4")
+        Dim num5count As Integer = CountCharacter(SlotDigits, "5")
 
         ' A value needs to appear in three of the six slots. Tiers add up, so 1,1,1,2,2,2 pays
         ' 55000, and "153525" has three 5s and pays 1.
