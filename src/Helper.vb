@@ -74,7 +74,7 @@ Module Helper
                                   tno1 As Integer, tno2 As Integer, tno3 As Integer,
                                   percent As Single) As Integer
         ' Each line joins the three values as decimal text and parses the result, so Set1 to Set6
-        ' are the six orderings of the player's digits. Digit order only stays distinct for values
+        ' are the six orderings of the drawn digits. Digit order only stays distinct for values
         ' 0 to 9. For example, 12, 3, 4 and 1, 2, 34 both become 1234.
         Dim Set1 = CType(no1 & no2 & no3, Integer)
         Dim Set2 = CType(no1 & no3 & no2, Integer)
@@ -93,7 +93,7 @@ Module Helper
         Dim price As Integer = 0
 
         ' All 36 pairings are tested, and each equal pair adds 167 × percent, so the payout grows
-        ' with the number of equal pairs. With distinct digits in any order, each player ordering
+        ' with the number of equal pairs. With distinct digits in any order, each drawn ordering
         ' equals exactly one ticket ordering, giving 6 hits, or 1002 at percent 1.0. Repeated
         ' digits score more: 1,1,2 against 1,1,2 gives 12 hits (2004), and 7,7,7 against 7,7,7
         ' gives all 36 (6012).

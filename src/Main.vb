@@ -103,6 +103,8 @@ Public Class Main
         CreateRecordMenu()
 
         ' Results
+        ' Initial results are drawn here so that a draw reached before the first reroll minute
+        ' still has numbers to compare.
         d31no1 = r.Next(0, 10)
         d31no2 = r.Next(0, 10)
         d31no3 = r.Next(0, 10)
@@ -165,8 +167,6 @@ Public Class Main
         f8no7 = r.Next(0, 100)
         f8no8 = r.Next(0, 100)
 
-        ' Initial results are drawn here so that a draw reached before the first reroll minute
-        ' still has numbers to compare.
         Call Helper.Loading()
     End Sub
 
